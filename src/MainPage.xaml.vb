@@ -496,18 +496,18 @@ Partial Public Class MainPage
 
             '' QRCode
             Me.ShowMessage(LanguageTexts.T094)
-            If (Me._WebService.CanExportVCard = True) Then
+            If (Me._WebService.CanExportQRCode = True) Then
                 Me.ShowMessage(LanguageTexts.T040, True)
                 Me.Dispatcher.BeginInvoke(Sub()
-                                              Me.optVCARD.IsEnabled = True
+                                              Me.optQRCode.IsEnabled = True
                                           End Sub)
             Else
                 Me.ShowMessage(LanguageTexts.T041, True)
                 Me.Dispatcher.BeginInvoke(Sub()
-                                              Me.optVCARD.IsEnabled = False
+                                              Me.optQRCode.IsEnabled = False
                                           End Sub)
                 Me.Dispatcher.BeginInvoke(Sub()
-                                              Me.optVCARD.IsChecked = False
+                                              Me.optQRCode.IsChecked = False
                                           End Sub)
             End If
 

@@ -126,6 +126,29 @@ Public Class WebService
 
     Const _ConnectionTimeout As Integer = 1000
 
+    ''' <summary>
+    ''' Runs a ConnectionTest against the host and port of WebServiceURL and waits for it at most
+    ''' _ConnectionTimeout ms. True when the connection succeeded; False when it failed, took
+    ''' longer, or the URL can't be read.
+    ''' </summary>
+    Public Function IsAvailable() As Boolean
+
+        Try
+            Dim uriWebService As New Uri(_WebServiceURL)
+            _ConnectionTest = New ConnectionTest()
+            _ConnectionTest.Host = uriWebService.Host
+            _ConnectionTest.Port = uriWebService.Port
+
+            Dim tdConnectionTest As New Threading.Thread(AddressOf _ConnectionTest.StartConnectionTest)
+            tdConnectionTest.IsBackground = True
+            tdConnectionTest.Start()
+            tdConnectionTest.Join(_ConnectionTimeout)
+            Return _ConnectionTest.ConnectionState = SocketError.Success
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
     Dim _CanConnectToWebService As Boolean = False
     ''' <summary>
     ''' Asks the service whether it is reachable. Returns False when the client could not be created

@@ -99,24 +99,6 @@ Namespace ExportContacts_ServiceReference
         End Sub
         
         ''' <summary>
-        ''' Uses the configuration endpoint with this name.
-        ''' </summary>
-        Public Sub New(ByVal endpointConfigurationName As String)
-            MyBase.New(endpointConfigurationName)
-        End Sub
-        
-        ''' <summary>
-        ''' Keeps the named endpoint's binding but sends to the given address instead.
-        ''' </summary>
-        Public Sub New(ByVal endpointConfigurationName As String, ByVal remoteAddress As String)
-            MyBase.New(endpointConfigurationName, remoteAddress)
-        End Sub
-        
-        Public Sub New(ByVal endpointConfigurationName As String, ByVal remoteAddress As System.ServiceModel.EndpointAddress)
-            MyBase.New(endpointConfigurationName, remoteAddress)
-        End Sub
-        
-        ''' <summary>
         ''' Builds the client from binding and address alone, without the client configuration.
         ''' </summary>
         Public Sub New(ByVal binding As System.ServiceModel.Channels.Binding, ByVal remoteAddress As System.ServiceModel.EndpointAddress)

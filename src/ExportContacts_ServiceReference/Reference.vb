@@ -314,4 +314,457 @@ Namespace ExportContacts_ServiceReference
             End If
         End Sub
     End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="ContactAddress", [Namespace]:="http://schemas.datacontract.org/2004/07/ExportContacts_ServiceHost")>  _
+    Partial Public Class ContactAddress
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        ''' <summary>
+        ''' Data contract for one address of a contact. A Contact holds these in its Addresses list.
+        ''' </summary>
+        Private AddressLine1Field As String
+        
+        Private AddressLine2Field As String
+        
+        Private BuildingField As String
+        
+        Private CityField As String
+        
+        Private CountryField As String
+        
+        Private FloorLevelField As String
+        
+        Private KindField As String
+        
+        Private PostalCodeField As String
+        
+        Private StateField As String
+        
+        <Global.System.ComponentModel.BrowsableAttribute(false)>  _
+        Public Event PropertyChanged As Global.System.ComponentModel.PropertyChangedEventHandler Implements Global.System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property AddressLine1() As String
+            Get
+                Return Me.AddressLine1Field
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.AddressLine1Field, value) <> true) Then
+                    Me.AddressLine1Field = value
+                    Me.RaisePropertyChanged("AddressLine1")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property AddressLine2() As String
+            Get
+                Return Me.AddressLine2Field
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.AddressLine2Field, value) <> true) Then
+                    Me.AddressLine2Field = value
+                    Me.RaisePropertyChanged("AddressLine2")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property Building() As String
+            Get
+                Return Me.BuildingField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.BuildingField, value) <> true) Then
+                    Me.BuildingField = value
+                    Me.RaisePropertyChanged("Building")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property City() As String
+            Get
+                Return Me.CityField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.CityField, value) <> true) Then
+                    Me.CityField = value
+                    Me.RaisePropertyChanged("City")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property Country() As String
+            Get
+                Return Me.CountryField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.CountryField, value) <> true) Then
+                    Me.CountryField = value
+                    Me.RaisePropertyChanged("Country")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property FloorLevel() As String
+            Get
+                Return Me.FloorLevelField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.FloorLevelField, value) <> true) Then
+                    Me.FloorLevelField = value
+                    Me.RaisePropertyChanged("FloorLevel")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property Kind() As String
+            Get
+                Return Me.KindField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.KindField, value) <> true) Then
+                    Me.KindField = value
+                    Me.RaisePropertyChanged("Kind")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property PostalCode() As String
+            Get
+                Return Me.PostalCodeField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.PostalCodeField, value) <> true) Then
+                    Me.PostalCodeField = value
+                    Me.RaisePropertyChanged("PostalCode")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property State() As String
+            Get
+                Return Me.StateField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.StateField, value) <> true) Then
+                    Me.StateField = value
+                    Me.RaisePropertyChanged("State")
+                End If
+            End Set
+        End Property
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            Dim propertyChanged As Global.System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New Global.System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="ContactCompleteName", [Namespace]:="http://schemas.datacontract.org/2004/07/ExportContacts_ServiceHost")>  _
+    Partial Public Class ContactCompleteName
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        ''' <summary>
+        ''' Data contract for the parts of a contact's name. A Contact holds one in CompleteName.
+        ''' </summary>
+        Private FirstNameField As String
+        
+        Private LastNameField As String
+        
+        Private MiddleNameField As String
+        
+        Private NickNameField As String
+        
+        Private SuffixField As String
+        
+        Private TitleField As String
+        
+        Private YoimFirstNameField As String
+        
+        Private YoimLastNameField As String
+        
+        <Global.System.ComponentModel.BrowsableAttribute(false)>  _
+        Public Event PropertyChanged As Global.System.ComponentModel.PropertyChangedEventHandler Implements Global.System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property FirstName() As String
+            Get
+                Return Me.FirstNameField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.FirstNameField, value) <> true) Then
+                    Me.FirstNameField = value
+                    Me.RaisePropertyChanged("FirstName")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property LastName() As String
+            Get
+                Return Me.LastNameField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.LastNameField, value) <> true) Then
+                    Me.LastNameField = value
+                    Me.RaisePropertyChanged("LastName")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property MiddleName() As String
+            Get
+                Return Me.MiddleNameField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.MiddleNameField, value) <> true) Then
+                    Me.MiddleNameField = value
+                    Me.RaisePropertyChanged("MiddleName")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property NickName() As String
+            Get
+                Return Me.NickNameField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.NickNameField, value) <> true) Then
+                    Me.NickNameField = value
+                    Me.RaisePropertyChanged("NickName")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property Suffix() As String
+            Get
+                Return Me.SuffixField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.SuffixField, value) <> true) Then
+                    Me.SuffixField = value
+                    Me.RaisePropertyChanged("Suffix")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property Title() As String
+            Get
+                Return Me.TitleField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.TitleField, value) <> true) Then
+                    Me.TitleField = value
+                    Me.RaisePropertyChanged("Title")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property YoimFirstName() As String
+            Get
+                Return Me.YoimFirstNameField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.YoimFirstNameField, value) <> true) Then
+                    Me.YoimFirstNameField = value
+                    Me.RaisePropertyChanged("YoimFirstName")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property YoimLastName() As String
+            Get
+                Return Me.YoimLastNameField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.YoimLastNameField, value) <> true) Then
+                    Me.YoimLastNameField = value
+                    Me.RaisePropertyChanged("YoimLastName")
+                End If
+            End Set
+        End Property
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            Dim propertyChanged As Global.System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New Global.System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
+    
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="ExportData", [Namespace]:="http://schemas.datacontract.org/2004/07/ExportContacts_ServiceHost")>  _
+    Partial Public Class ExportData
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        ''' <summary>
+        ''' Data contract that ends an export: the export's Guid, the chosen format, the e-mail address to send it to and the Outlook import.
+        ''' </summary>
+        Private ClearOutlookFolderField As Boolean
+        
+        Private ExportToCSVField As Boolean
+        
+        Private ExportToQRCodeField As Boolean
+        
+        Private ExportToVCardField As Boolean
+        
+        Private ExportToXMLField As Boolean
+        
+        Private GuidField As System.Guid
+        
+        Private ImportToOutlookField As Boolean
+        
+        Private OutlookFolderNameField As String
+        
+        Private SendToEMailAddressField As String
+        
+        <Global.System.ComponentModel.BrowsableAttribute(false)>  _
+        Public Event PropertyChanged As Global.System.ComponentModel.PropertyChangedEventHandler Implements Global.System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property ClearOutlookFolder() As Boolean
+            Get
+                Return Me.ClearOutlookFolderField
+            End Get
+            Set
+                If (Me.ClearOutlookFolderField.Equals(value) <> true) Then
+                    Me.ClearOutlookFolderField = value
+                    Me.RaisePropertyChanged("ClearOutlookFolder")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property ExportToCSV() As Boolean
+            Get
+                Return Me.ExportToCSVField
+            End Get
+            Set
+                If (Me.ExportToCSVField.Equals(value) <> true) Then
+                    Me.ExportToCSVField = value
+                    Me.RaisePropertyChanged("ExportToCSV")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property ExportToQRCode() As Boolean
+            Get
+                Return Me.ExportToQRCodeField
+            End Get
+            Set
+                If (Me.ExportToQRCodeField.Equals(value) <> true) Then
+                    Me.ExportToQRCodeField = value
+                    Me.RaisePropertyChanged("ExportToQRCode")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property ExportToVCard() As Boolean
+            Get
+                Return Me.ExportToVCardField
+            End Get
+            Set
+                If (Me.ExportToVCardField.Equals(value) <> true) Then
+                    Me.ExportToVCardField = value
+                    Me.RaisePropertyChanged("ExportToVCard")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property ExportToXML() As Boolean
+            Get
+                Return Me.ExportToXMLField
+            End Get
+            Set
+                If (Me.ExportToXMLField.Equals(value) <> true) Then
+                    Me.ExportToXMLField = value
+                    Me.RaisePropertyChanged("ExportToXML")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property Guid() As System.Guid
+            Get
+                Return Me.GuidField
+            End Get
+            Set
+                If (Me.GuidField.Equals(value) <> true) Then
+                    Me.GuidField = value
+                    Me.RaisePropertyChanged("Guid")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property ImportToOutlook() As Boolean
+            Get
+                Return Me.ImportToOutlookField
+            End Get
+            Set
+                If (Me.ImportToOutlookField.Equals(value) <> true) Then
+                    Me.ImportToOutlookField = value
+                    Me.RaisePropertyChanged("ImportToOutlook")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property OutlookFolderName() As String
+            Get
+                Return Me.OutlookFolderNameField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.OutlookFolderNameField, value) <> true) Then
+                    Me.OutlookFolderNameField = value
+                    Me.RaisePropertyChanged("OutlookFolderName")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property SendToEMailAddress() As String
+            Get
+                Return Me.SendToEMailAddressField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.SendToEMailAddressField, value) <> true) Then
+                    Me.SendToEMailAddressField = value
+                    Me.RaisePropertyChanged("SendToEMailAddress")
+                End If
+            End Set
+        End Property
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            Dim propertyChanged As Global.System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New Global.System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
 End Namespace
