@@ -179,7 +179,7 @@ Public Class WebService
 
     Private Sub _WebService_CanConnectToWebServiceCompleted(sender As Object, e As ExportContacts_WPApp.ExportContacts_ServiceReference.CanConnectToWebServiceCompletedEventArgs) Handles _WebService.CanConnectToWebServiceCompleted
         ' The result is stored before the flag so the waiting method reads the new value.
-        _CanConnectToWebService = e.Result
+        _CanConnectToWebService = e.Error Is Nothing AndAlso e.Result
         _IsCompleted = True
     End Sub
 
@@ -208,7 +208,7 @@ Public Class WebService
     End Function
 
     Private Sub _WebService_CanImportToOutlookCompleted(sender As Object, e As ExportContacts_WPApp.ExportContacts_ServiceReference.CanImportToOutlookCompletedEventArgs) Handles _WebService.CanImportToOutlookCompleted
-        _CanImportToOutlook = e.Result
+        _CanImportToOutlook = e.Error Is Nothing AndAlso e.Result
         _IsCompleted = True
     End Sub
 
@@ -237,7 +237,7 @@ Public Class WebService
     End Function
 
     Private Sub _WebService_CanExportToCSVCompleted(sender As Object, e As ExportContacts_WPApp.ExportContacts_ServiceReference.CanExportToCSVCompletedEventArgs) Handles _WebService.CanExportToCSVCompleted
-        _CanExportCSV = e.Result
+        _CanExportCSV = e.Error Is Nothing AndAlso e.Result
         _IsCompleted = True
     End Sub
 
@@ -264,7 +264,7 @@ Public Class WebService
     End Function
 
     Private Sub _WebService_CanExportToXMLCompleted(sender As Object, e As ExportContacts_WPApp.ExportContacts_ServiceReference.CanExportToXMLCompletedEventArgs) Handles _WebService.CanExportToXMLCompleted
-        _CanExportXML = e.Result
+        _CanExportXML = e.Error Is Nothing AndAlso e.Result
         _IsCompleted = True
     End Sub
 
@@ -292,7 +292,7 @@ Public Class WebService
     End Function
 
     Private Sub _WebService_CanExportToVCardCompleted(sender As Object, e As ExportContacts_WPApp.ExportContacts_ServiceReference.CanExportToVCardCompletedEventArgs) Handles _WebService.CanExportToVCardCompleted
-        _CanExportVCard = e.Result
+        _CanExportVCard = e.Error Is Nothing AndAlso e.Result
         _IsCompleted = True
     End Sub
 
@@ -320,7 +320,7 @@ Public Class WebService
     End Function
 
     Private Sub _WebService_CanExportToQRCodeCompleted(sender As Object, e As ExportContacts_WPApp.ExportContacts_ServiceReference.CanExportToQRCodeCompletedEventArgs) Handles _WebService.CanExportToQRCodeCompleted
-        _CanExportQRCode = e.Result
+        _CanExportQRCode = e.Error Is Nothing AndAlso e.Result
         _IsCompleted = True
     End Sub
 
@@ -352,7 +352,7 @@ Public Class WebService
     End Function
 
     Private Sub _WebService_ExportContactsCompleted(sender As Object, e As ExportContacts_WPApp.ExportContacts_ServiceReference.ExportContactsCompletedEventArgs) Handles _WebService.ExportContactsCompleted
-        _ExportSuccessful = e.Result
+        _ExportSuccessful = e.Error Is Nothing AndAlso e.Result
         _IsCompleted = True
     End Sub
 
@@ -382,7 +382,7 @@ Public Class WebService
 
 
     Private Sub _WebService_EndExportContactsCompleted(sender As Object, e As ExportContacts_WPApp.ExportContacts_ServiceReference.EndExportContactsCompletedEventArgs) Handles _WebService.EndExportContactsCompleted
-        _ExportSuccessful = e.Result
+        _ExportSuccessful = e.Error Is Nothing AndAlso e.Result
         _IsCompleted = True
     End Sub
 
@@ -410,7 +410,7 @@ Public Class WebService
     End Function
 
     Private Sub _WebService_ExportPhotosCompleted(sender As Object, e As ExportContacts_ServiceReference.ExportPhotosCompletedEventArgs) Handles _WebService.ExportPhotosCompleted
-        _ExportSuccessful = e.Result
+        _ExportSuccessful = e.Error Is Nothing AndAlso e.Result
         _IsCompleted = True
     End Sub
 
