@@ -1,8 +1,4 @@
 ' Stand-in for the export web service: the formats it writes the exported contacts in.
-Imports System.Reflection
-Imports System.Runtime.Serialization
-Imports System.Text
-Imports QRCoder
 
 Public Module ContactFormats
 

@@ -1,11 +1,6 @@
 ' Stand-in for the export web service: answers the app's SOAP 1.1 calls (as BasicHttpBinding sends
 ' them) on a loopback URL, keeps the contacts of each export and, when the export ends, mails the
 ' chosen format into a pickup folder or writes the contacts into an Outlook folder stand-in.
-Imports System.Net
-Imports System.Net.Mail
-Imports System.Runtime.Serialization
-Imports System.Text
-Imports System.Xml.Linq
 
 Public Class ExportService
     Implements IDisposable

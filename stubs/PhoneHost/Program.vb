@@ -7,8 +7,6 @@
 '   wait TEXT          waits, at most a minute, until a popup line holds TEXT, then shows the popup
 '   show NAME          a list box's lines, or a control's text, checked and enabled state
 '   quit
-Imports ExportContacts_WPApp
-Imports Microsoft.Phone.Tasks
 
 Module Program
 

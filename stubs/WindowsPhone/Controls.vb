@@ -1,5 +1,5 @@
 ' Stand-in for the Windows Phone SDK (Silverlight runtime): the controls that the pages use, and
-' the public Raise... and Is... members by which the device stand-in delivers taps.
+' the public Raise... members and IsChecked by which the device stand-in delivers taps.
 Namespace System.Windows.Controls
 
     Public Class Control

@@ -1,7 +1,5 @@
 ' Stand-in for the Windows Phone SDK: the app's settings, kept in a JSON file so that they outlive
 ' a restart of the app.
-Imports System.IO
-Imports System.Text.Json
 
 Namespace System.IO.IsolatedStorage
     Public Class IsolatedStorageSettings

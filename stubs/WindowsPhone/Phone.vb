@@ -1,6 +1,5 @@
 ' Stand-in for the Windows Phone SDK: the page and its application bar, the launchers and
 ' choosers, the licence and the network information.
-Imports System.Windows
 
 Namespace Microsoft.Phone.Controls
     Public Class PhoneApplicationPage

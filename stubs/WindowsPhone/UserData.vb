@@ -1,7 +1,5 @@
 ' Stand-in for the Windows Phone SDK: the phone's contacts, read from a JSON file (an array of
 ' contacts with the members below; Picture holds the photo's bytes in Base64).
-Imports System.IO
-Imports System.Text.Json
 
 Namespace Microsoft.Phone.UserData
     Public Enum FilterKind

@@ -1,6 +1,5 @@
 ' Stand-in for the Windows Phone SDK (Silverlight runtime): the application, the element tree that
 ' Application.LoadComponent builds from a page's XAML, and the message box.
-Imports System.Xml.Linq
 
 Namespace System.Windows
 

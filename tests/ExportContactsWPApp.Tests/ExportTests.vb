@@ -1,6 +1,3 @@
-Imports System.Net
-Imports ExportContactsService
-
 ''' <summary>
 ''' The connection test and the export, through MainPage, against the export service stand-in on a
 ''' free loopback port.

@@ -1,5 +1,3 @@
-Imports Microsoft.Phone.Tasks
-
 Public Class MainPageTests
 
     <Fact>

@@ -1,6 +1,3 @@
-Imports System.Text.Json
-Imports Microsoft.Phone.Controls
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
@@ -89,5 +86,6 @@ Public Class Phone
     Public Sub Dispose() Implements IDisposable.Dispose
         Console.SetOut(_StandardOutput)
         Microsoft.Phone.Marketplace.LicenseInformation.Trial = True
+        Directory.Delete(Folder, True)
     End Sub
 End Class
