@@ -41,7 +41,9 @@ Public Class WebService
                 ' Set before ConnectAsync so the socket travels with the event args into the
                 ' Completed handler.
                 _SocketEventArgs.UserToken = _Socket
-                _Socket.ConnectAsync(_SocketEventArgs)
+                ' ConnectAsync returns False when the connect finished at once; Completed is not
+                ' raised then, so its handler is run here.
+                If Not _Socket.ConnectAsync(_SocketEventArgs) Then _SocketEventArgs_Completed(_Socket, _SocketEventArgs)
 
                 ' Waits for the Completed handler. If anything above throws, the Catch leaves
                 ' _SocketError at its initial value.
