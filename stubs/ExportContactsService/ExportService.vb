@@ -75,11 +75,11 @@ Public Class ExportService
                 bolResult = ExportPhoto(Guid.Parse(Parameter(xmlParameters, "Guid").Value), Parameter(xmlParameters, "ContactDisplayName").Value, Parameter(xmlParameters, "PictureBase64String").Value)
             Case "EndExportContacts"
                 Try
-                bolResult = EndExport(Read(Of ExportData)(Parameter(xmlParameters, "ExportData")))
-            Catch ex As Exception
-                Console.WriteLine("Export failed: " & ex.Message)
-                bolResult = False
-            End Try
+                    bolResult = EndExport(Read(Of ExportData)(Parameter(xmlParameters, "ExportData")))
+                Catch ex As Exception
+                    Console.WriteLine("Export failed: " & ex.Message)
+                    bolResult = False
+                End Try
             Case "SendException"
                 File.AppendAllText(Path.Combine(_OutFolder, "exceptions.log"), Parameter(xmlParameters, "ExceptionText").Value & Environment.NewLine)
             Case Else
