@@ -1225,7 +1225,7 @@ Partial Public Class MainPage
         Try
             Me.popTextMessage.IsOpen = False
 
-            If (Me.optCSV.IsEnabled = False) AndAlso (Me.optXML.IsEnabled = False) AndAlso (Me.optVCARD.IsEnabled = False) Then
+            If (Me.optCSV.IsEnabled = False) AndAlso (Me.optXML.IsEnabled = False) AndAlso (Me.optVCARD.IsEnabled = False) AndAlso (Me.optQRCode.IsEnabled = False) Then
                 Me.lblEmailAddress.Foreground = New SolidColorBrush(CType(Application.Current.Resources("PhoneDisabledColor"), Color))
 
                 Me.txtEmailAddress.Text = String.Empty

@@ -67,8 +67,8 @@ Public Class ExportTests
             Assert.False(objPhone.Find(Of CheckBox)("chkOutlook").IsChecked)
 
             objPhone.Find(Of Border)("btnClosePopupTextMessage").RaiseMouseLeftButtonDown()
-            Assert.False(objPhone.Find(Of TextBox)("txtEmailAddress").IsEnabled)
-            Assert.Equal("", objPhone.Find(Of TextBox)("txtEmailAddress").Text)
+            Assert.True(objPhone.Find(Of TextBox)("txtEmailAddress").IsEnabled)
+            Assert.Equal("me@example.com", objPhone.Find(Of TextBox)("txtEmailAddress").Text)
         End Using
     End Sub
 
