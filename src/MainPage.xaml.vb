@@ -573,7 +573,7 @@ Partial Public Class MainPage
             'Email-Format korrekt ?
             Me.ShowMessage(LanguageTexts.T095)
             Dim rgxEMailAddressregEx As New System.Text.RegularExpressions.Regex("^[A-Z0-9._%-]+@[A-Z0-9.-]+\.[A-Z]{2,4}$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-            If (rgxEMailAddressregEx.IsMatch(Me._ExportData.SendToEMailAddress) = True) Then
+            If (Me._ExportData.ImportToOutlook AndAlso String.IsNullOrWhiteSpace(Me._ExportData.SendToEMailAddress)) OrElse (rgxEMailAddressregEx.IsMatch(Me._ExportData.SendToEMailAddress) = True) Then
                 Me.ShowMessage(LanguageTexts.T048, True)
             Else
                 Me.ShowMessage(LanguageTexts.T049, True)

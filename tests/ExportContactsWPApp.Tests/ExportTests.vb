@@ -132,6 +132,22 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub OutlookImportAloneNeedsNoEmailAddress()
+        Using objPhone As New Phone(), objService = StartService(objPhone, Formats:="none", Outlook:=True)
+            RunTest(objPhone)
+            objPhone.Find(Of Border)("btnClosePopupTextMessage").RaiseMouseLeftButtonDown()
+            Assert.False(objPhone.Find(Of TextBox)("txtEmailAddress").IsEnabled)
+            Assert.Equal("", objPhone.Find(Of TextBox)("txtEmailAddress").Text)
+
+            objPhone.Find(Of CheckBox)("chkOutlook").IsChecked = True
+            objPhone.Find(Of TextBox)("txtOutlookFolderName").Text = "Team"
+            Assert.Equal("Export finished.", Export(objPhone, "Export finished.").Last())
+            Assert.Equal(3, Directory.GetFiles(Path.Combine(objPhone.Folder, "outlook", "Team")).Length)
+            Assert.Empty(Directory.GetFiles(Path.Combine(objPhone.Folder, "out", "mail")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheTrialExportsTenContactsAndStillEndsTheExport()
         Dim dicSettings As New Dictionary(Of String, Object) From {{"ExportQRCode", True}, {"ExportEMail", "me@example.com"}}
         Using objPhone As New Phone(ContactCount:=12, Settings:=dicSettings), objService = StartService(objPhone)
