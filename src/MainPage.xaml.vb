@@ -30,7 +30,7 @@ Partial Public Class MainPage
     Private _ExportContacts As List(Of String) = Nothing
     Private _ExportDetails As List(Of String) = Nothing
 
-    Private _WebServiceURL As String = "http://export-service.example:49998/ExportContactsService"
+    Private _WebServiceURL As String = "https://export-service.example:49998/ExportContactsService"
     Private _WebService As WebService = Nothing
     Private _IsTrial As Boolean = True
     Private _IsTested As Boolean = False

@@ -110,16 +110,16 @@ Public Class WebService
     Dim WithEvents _WebService As ExportContacts_ServiceReference.ExportContactsClient = Nothing
 
     ''' <summary>
-    ''' The client is built in code with a BasicHttpBinding, so the endpoint comes only from URL. If
-    ''' EndpointAddress rejects URL, _WebService stays Nothing and every method returns False or
-    ''' does nothing.
+    ''' The client is built in code with a BasicHttpBinding, so the endpoint comes only from URL; an
+    ''' https URL gets transport security. If EndpointAddress rejects URL, _WebService stays Nothing
+    ''' and every method returns False or does nothing.
     ''' </summary>
     Public Sub New(ByVal URL As String)
 
         Try
 
             _WebServiceURL = URL
-            _WebService = New ExportContacts_ServiceReference.ExportContactsClient(New System.ServiceModel.BasicHttpBinding, New System.ServiceModel.EndpointAddress(_WebServiceURL))
+            _WebService = New ExportContacts_ServiceReference.ExportContactsClient(New System.ServiceModel.BasicHttpBinding(If(URL.StartsWith("https:", StringComparison.OrdinalIgnoreCase), System.ServiceModel.BasicHttpSecurityMode.Transport, System.ServiceModel.BasicHttpSecurityMode.None)), New System.ServiceModel.EndpointAddress(_WebServiceURL))
         Catch ex As Exception
             _WebService = Nothing
         End Try
