@@ -816,6 +816,7 @@ Partial Public Class MainPage
                         stmPicture = objContact.GetPicture()
                         bytPicture = New Byte(CInt(stmPicture.Length - 1)) {}
                         stmPicture.Read(bytPicture, 0, bytPicture.Length)
+                        stmPicture.Dispose()
                         strPicture = Convert.ToBase64String(bytPicture)
                         intChunkSize = 4000
                         intIndex = 0

@@ -49,6 +49,8 @@ Public Class WebService
                 ' _SocketError at its initial value.
                 Do Until _IsCompleted
                 Loop
+                _Socket.Close()
+                _SocketEventArgs.Dispose()
 
             Catch ex As Exception
             End Try
