@@ -57,7 +57,7 @@ Partial Public Class MainPage
             ' Kontakte auflisten
             LoadContacts()
 
-            If CType(Application.Current.Resources("PhoneBackgroundBrush"), SolidColorBrush).Color = Color.FromArgb(255, 255, 255, 255) Then
+            If CType(Application.Current.Resources("PhoneBackgroundBrush"), SolidColorBrush).Color = Colors.White Then
 
                 Me.imgEndpointInfo.Source = New BitmapImage(New Uri("/Images/question2.png", UriKind.Relative))
                 Me.imgExportformatInfo.Source = New BitmapImage(New Uri("/Images/question2.png", UriKind.Relative))

@@ -22,6 +22,7 @@ Namespace System.Windows.Media
 
     Public NotInheritable Class Colors
         Public Shared ReadOnly Property Gray As Color = Color.FromArgb(255, 128, 128, 128)
+        Public Shared ReadOnly Property White As Color = Color.FromArgb(255, 255, 255, 255)
     End Class
 
     Public Class Brush

@@ -10,7 +10,7 @@ Namespace System.Windows
         ''' Starts with the entries of the phone's dark theme that the pages read.
         ''' </summary>
         Public ReadOnly Property Resources As New Dictionary(Of String, Object) From {
-            {"PhoneForegroundBrush", New Media.SolidColorBrush(Media.Color.FromArgb(255, 255, 255, 255))},
+            {"PhoneForegroundBrush", New Media.SolidColorBrush(Media.Colors.White)},
             {"PhoneBackgroundBrush", New Media.SolidColorBrush(Media.Color.FromArgb(255, 0, 0, 0))},
             {"PhoneDisabledColor", Media.Color.FromArgb(102, 255, 255, 255)}}
 
