@@ -1061,7 +1061,7 @@ Partial Public Class MainPage
             '' Outlook
             Dim bolImportOutlook As Boolean = False
             Dim bolClearFolder As Boolean = False
-            Dim stbOutlookFolderName As String = Nothing
+            Dim strOutlookFolderName As String = Nothing
             If (Not IsolatedStorageSettings.ApplicationSettings.TryGetValue(Of Boolean)("ImportOutlook", bolImportOutlook)) Then
                 IsolatedStorageSettings.ApplicationSettings.Add("ImportOutlook", False)
                 bolImportOutlook = False
@@ -1070,13 +1070,13 @@ Partial Public Class MainPage
                 IsolatedStorageSettings.ApplicationSettings.Add("ClearFolder", False)
                 bolClearFolder = False
             End If
-            If (Not IsolatedStorageSettings.ApplicationSettings.TryGetValue(Of String)("OutlookFolderName", stbOutlookFolderName)) Then
+            If (Not IsolatedStorageSettings.ApplicationSettings.TryGetValue(Of String)("OutlookFolderName", strOutlookFolderName)) Then
                 IsolatedStorageSettings.ApplicationSettings.Add("OutlookFolderName", "")
-                stbOutlookFolderName = ""
+                strOutlookFolderName = ""
             End If
             Me.chkOutlook.IsChecked = bolImportOutlook
             Me.chkClearFolder.IsChecked = bolClearFolder
-            Me.txtOutlookFolderName.Text = stbOutlookFolderName
+            Me.txtOutlookFolderName.Text = strOutlookFolderName
 
 
         Catch ex As Exception
