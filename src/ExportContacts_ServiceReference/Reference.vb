@@ -767,4 +767,124 @@ Namespace ExportContacts_ServiceReference
             End If
         End Sub
     End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="ContactEMailAddress", [Namespace]:="http://schemas.datacontract.org/2004/07/ExportContacts_ServiceHost")>  _
+    Public Class ContactEMailAddress
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        ''' <summary>
+        ''' Both fields start as Nothing. No setter checks format or length, so any string,
+        ''' including an empty one, is stored as given.
+        ''' </summary>
+        Private EMailAddressField As String
+        
+        Private KindField As String
+        
+        ''' <summary>
+        ''' With no Name given, the property name is the member name in the message, so renaming
+        ''' EMailAddress breaks the exchange with the service.
+        ''' </summary>
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property EMailAddress() As String
+            Get
+                Return Me.EMailAddressField
+            End Get
+            Set
+                ' Compares references, not text. Assigning the same string instance raises
+                ' nothing, but an equal string in a new instance still raises PropertyChanged.
+                ' Replacing Nothing with Nothing is silent too.
+                If (Object.ReferenceEquals(Me.EMailAddressField, value) <> true) Then
+                    Me.EMailAddressField = value
+                    Me.RaisePropertyChanged("EMailAddress")
+                End If
+            End Set
+        End Property
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property Kind() As String
+            Get
+                Return Me.KindField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.KindField, value) <> true) Then
+                    Me.KindField = value
+                    Me.RaisePropertyChanged("Kind")
+                End If
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' Raised synchronously on whichever thread runs the setter, so handlers that touch the UI
+        ''' need the property set on the UI thread.
+        ''' </summary>
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            ' PropertyChangedEvent is the delegate field Visual Basic creates for the event.
+            ' Copying it to a local first means a handler removed on another thread between the
+            ' check and the call cannot leave Nothing to invoke.
+            Dim propertyChanged As System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
+    
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0"),  _
+     System.Runtime.Serialization.DataContractAttribute(Name:="ContactPhoneNumber", [Namespace]:="http://schemas.datacontract.org/2004/07/ExportContacts_ServiceHost")>  _
+    Public Class ContactPhoneNumber
+        Inherits Object
+        Implements System.ComponentModel.INotifyPropertyChanged
+        
+        Private KindField As String
+        
+        Private PhoneNumberField As String
+        
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property Kind() As String
+            Get
+                Return Me.KindField
+            End Get
+            Set
+                ' Same reference check as in ContactEMailAddress: an equal phone kind in a new
+                ' string instance still raises PropertyChanged.
+                If (Object.ReferenceEquals(Me.KindField, value) <> true) Then
+                    Me.KindField = value
+                    Me.RaisePropertyChanged("Kind")
+                End If
+            End Set
+        End Property
+        
+        ''' <summary>
+        ''' As with EMailAddress, the property name is the member name in the message, so renaming
+        ''' PhoneNumber breaks the exchange.
+        ''' </summary>
+        <System.Runtime.Serialization.DataMemberAttribute()>  _
+        Public Property PhoneNumber() As String
+            Get
+                Return Me.PhoneNumberField
+            End Get
+            Set
+                If (Object.ReferenceEquals(Me.PhoneNumberField, value) <> true) Then
+                    Me.PhoneNumberField = value
+                    Me.RaisePropertyChanged("PhoneNumber")
+                End If
+            End Set
+        End Property
+        
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
+        
+        Protected Sub RaisePropertyChanged(ByVal propertyName As String)
+            ' Copied to a local for the same reason as in ContactEMailAddress, so an unsubscribe
+            ' between check and call cannot cause a null call.
+            Dim propertyChanged As System.ComponentModel.PropertyChangedEventHandler = Me.PropertyChangedEvent
+            If (Not (propertyChanged) Is Nothing) Then
+                propertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(propertyName))
+            End If
+        End Sub
+    End Class
 End Namespace
